@@ -35,8 +35,9 @@ Partial Public Class GARVEVEL_APP
         CheckForIllegalCrossThreadCalls = False
 
         'SET THREADS
+        ' Not started: under Mono a second thread that pumps messages takes the X events that the
+        ' form's own thread waits for, and the window hangs.
         thread_wait_for_data = New Thread(AddressOf ER.WaitForData)
-        thread_wait_for_data.Start()
 
         thread_sleep = New Thread(AddressOf ER.Sleep)
         thread_sleep.Start()
@@ -290,7 +291,7 @@ Partial Public Class GARVEVEL_APP
         End If
 
         ' Two screenshots in the same second get the same name.
-        bmp.Save(Directory.GetCurrentDirectory + "\SCREENSHOT\" + "MAV-" & DateTime.Now.Year & "_" & DateTime.Now.Month & "_" & DateTime.Now.Day & "___" & DateTime.Now.Hour & "_" & DateTime.Now.Minute & "_" & DateTime.Now.Second & ".png", ImageFormat.Png)
+        bmp.Save(Path.Combine(Directory.GetCurrentDirectory, "SCREENSHOT", "MAV-" & DateTime.Now.Year & "_" & DateTime.Now.Month & "_" & DateTime.Now.Day & "___" & DateTime.Now.Hour & "_" & DateTime.Now.Minute & "_" & DateTime.Now.Second & ".png"), ImageFormat.Png)
         Process.Start("explorer.exe", Directory.GetCurrentDirectory + "\SCREENSHOT")
         Label_Status1.Text = "SCREENSHOT DONE"
     End Sub

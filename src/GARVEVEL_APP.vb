@@ -11,8 +11,6 @@ Imports System.Windows.Forms.DataVisualization
 Partial Public Class GARVEVEL_APP
     Inherits System.Windows.Forms.Form
 
-    Const VendorID1 As Integer = &H1781
-    Const ProductID1 As Integer = &H7F0
 
 
     ''' <summary>
