@@ -35,39 +35,31 @@ Partial Public Class GARVEVEL_APP
         CheckForIllegalCrossThreadCalls = False
 
         'SET THREADS
-        ' Not started: under Mono a second thread that pumps messages takes the X events that the
-        ' form's own thread waits for, and the window hangs.
+        ' None is started: each would build a main form of its own, as the form's default instance
+        ' belongs to the thread that asks for it. Under Mono, forms built on several threads at once
+        ' corrupt memory, and a second thread that pumps messages takes the X events that the
+        ' window waits for, so that it hangs.
         thread_wait_for_data = New Thread(AddressOf ER.WaitForData)
 
         thread_sleep = New Thread(AddressOf ER.Sleep)
-        thread_sleep.Start()
 
         thread_PtoA = New Thread(AddressOf Math1.PtoA)
-        thread_PtoA.Start()
 
         thread_RawPtoP = New Thread(AddressOf Math1.RawPtoP)
-        thread_RawPtoP.Start()
 
         thread_RawTtoT = New Thread(AddressOf Math1.RawTtoT)
-        thread_RawTtoT.Start()
 
         thread_Chart_ALT = New Thread(AddressOf ER.Chart_ALT)
-        thread_Chart_ALT.Start()
 
         thread_Chart_PRE = New Thread(AddressOf ER.Chart_PRE)
-        thread_Chart_PRE.Start()
 
         thread_Chart_TMP = New Thread(AddressOf ER.Chart_TMP)
-        thread_Chart_TMP.Start()
 
         thread_Chart_VEL = New Thread(AddressOf ER.Chart_VEL)
-        thread_Chart_VEL.Start()
 
         thread_Chart_BAT = New Thread(AddressOf ER.Chart_BAT)
-        thread_Chart_BAT.Start()
 
         thread_Chart_ACC = New Thread(AddressOf ER.Chart_ACC)
-        thread_Chart_ACC.Start()
 
         ConnectToHID(Me)
         DataReceived = False
