@@ -97,7 +97,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                 Dim line = points.Select(Function(p) New PointF(
                     CSng((p.XValue - xMin) / If(xMax > xMin, xMax - xMin, 1) * (Width - 1)),
                     CSng((yMax - p.YValues(0)) / If(yMax > yMin, yMax - yMin, 1) * (Height - 1)))).ToArray()
-                Using pen As New Pen(colors(s Mod colors.Length), Math.Max(1, Series(s).BorderWidth))
+                Using pen As New Pen(colors(s Mod colors.Length), Series(s).BorderWidth)
                     e.Graphics.DrawLines(pen, line)
                 End Using
             Next
@@ -164,7 +164,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
 
         Public Property ChartArea As String
         Public Property ChartType As SeriesChartType
-        Public Property BorderWidth As Integer
+        Public Property BorderWidth As Integer = 1
         Public Property BorderDashStyle As ChartDashStyle
         Public Property Legend As String
         Public Property LegendText As String

@@ -17,7 +17,7 @@ Public Module HIDDLLInterface
     Private notify As Boolean
     Private ReadOnly replies As New Queue(Of Byte())
     Private stream As New List(Of Byte())
-    Private next1 As Integer
+    Private nextReply As Integer
     Private repeatLast As Boolean
 
     Public Function ConnectToHID(target As Form) As Boolean
@@ -35,7 +35,7 @@ Public Module HIDDLLInterface
     End Function
 
     Private Sub Watch_Tick(sender As Object, e As EventArgs) Handles Watch.Tick
-        Dim present = File.Exists(Environment.GetEnvironmentVariable("MAV_DEVICE") & "")
+        Dim present = File.Exists(Environment.GetEnvironmentVariable("MAV_DEVICE"))
         ' While a modal dialog disables the form, a change waits until it closes.
         If present = plugged OrElse Not form.Enabled Then Return
         plugged = present
@@ -64,7 +64,7 @@ Public Module HIDDLLInterface
     Public Sub hidSetReadNotify(hidHandle As Integer, value As Boolean)
         notify = value
         If notify Then
-            For Each reply In replies
+            For waiting = 1 To replies.Count
                 form.BeginInvoke(New MethodInvoker(Sub() form.OnRead(Handle)))
             Next
         End If
@@ -90,12 +90,12 @@ Public Module HIDDLLInterface
         Unsafe.CopyBlock(report(0), buffer, 65)
         Dim reply(63) As Byte
         If report(1) = 255 Then
-            If next1 < stream.Count Then reply = stream(next1)
-            If next1 < stream.Count - 1 OrElse Not repeatLast Then next1 += 1
+            If nextReply < stream.Count Then reply = stream(nextReply)
+            If nextReply < stream.Count - 1 OrElse Not repeatLast Then nextReply += 1
         Else
             Dim image = ReadImage()
             stream = New List(Of Byte())
-            next1 = 0
+            nextReply = 0
             repeatLast = False
             Select Case report(1)
                 Case 200
