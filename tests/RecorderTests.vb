@@ -5,9 +5,7 @@
 Public Class RecorderTests
 
     ''' <summary>The data page of the C-coefficient revisions, worked by hand in the tests below.</summary>
-    Private Shared Function Page(id As String) As String
-        Return "PAGE " & Bytes(100S, -60S, 80000, -40000, 100S, 200S, 400S, 0S, 0S, id, CUShort(7), CByte(5))
-    End Function
+    Private Shared ReadOnly Page As String = "PAGE " & Bytes(100S, -60S, 80000, -40000, 100S, 200S, 400S, 0S, 0S, "TST1", CUShort(7), CByte(5))
 
     Private Shared Function Device(revision As String, page As String, ParamArray memory() As String) As String()
         Return {"INFO 01.02;01.00;" & revision, "SETTINGS 005;TST1;00007",
@@ -29,7 +27,7 @@ Public Class RecorderTests
     <Fact>
     Public Sub PluggingReadsInfoAndSettings()
         Run(Sub(form)
-                Plug(form, Device("1.50", Page("TST1")))
+                Plug(form, Device("1.50", Page))
                 Assert.Equal("USB CONNECTED", form.Button_BREO_M.Text)
                 Assert.Equal(Color.Green, form.Button_BREO_M.BackColor)
                 Assert.Equal({"01.02", "01.00", "1.50"}, {form.Label_Fw.Text, form.Label_boot.Text, form.Label_rev.Text})
@@ -41,7 +39,7 @@ Public Class RecorderTests
     <Fact>
     Public Sub UnpluggingResetsTheLabelsAndButtons()
         Run(Sub(form)
-                Plug(form, Device("1.50", Page("TST1")))
+                Plug(form, Device("1.50", Page))
                 File.Delete(Environment.GetEnvironmentVariable("MAV_DEVICE"))
                 WaitFor(Function() form.Button_BREO_M.Text = "USB NOT CONNECTED")
                 Assert.Equal({"00.00", "00.00", "00.00"}, {form.Label_Fw.Text, form.Label_boot.Text, form.Label_rev.Text})
@@ -52,7 +50,7 @@ Public Class RecorderTests
     <Fact>
     Public Sub ReadSettingsFillsTheBoxes()
         Run(Sub(form)
-                Plug(form, Device("1.50", Page("TST1")))
+                Plug(form, Device("1.50", Page))
                 Dim image = Environment.GetEnvironmentVariable("MAV_DEVICE")
                 File.WriteAllText(image, File.ReadAllText(image).Replace("SETTINGS 005;TST1;00007", "SETTINGS 042;AB12;00031"))
                 form.Button_SETTINGS.PerformClick()
@@ -64,7 +62,7 @@ Public Class RecorderTests
     <Fact>
     Public Sub DownloadSignatureWritesAndOpensItsFile()
         Run(Sub(form)
-                Plug(form, Device("1.50", Page("TST1")))
+                Plug(form, Device("1.50", Page))
                 form.Button_signature.PerformClick()
                 Assert.Equal("DL SIGN DONE", form.Label_Status1.Text)
                 Dim saved = Directory.GetFiles(Path.Combine("DOWNLOAD", "TST1", "SIGNATURE")).Single()
@@ -100,7 +98,7 @@ Public Class RecorderTests
     Public Sub DownloadMemoryRevision150()
         Run(Sub(form)
                 ' Pressure 00 00 C4 (FF above: -3932160), temperature 262144, battery 512, axes 265, 15, 15.
-                Dim row = DownloadedRow(form, "1.50", Page("TST1"), Bytes(CByte(0), CByte(0), CByte(&HC4), 262144, 512S, 265S, 15S, 15S), Bytes())
+                Dim row = DownloadedRow(form, "1.50", Page, Bytes(CByte(0), CByte(0), CByte(&HC4), 262144, 512S, 265S, 15S, 15S), Bytes())
                 Assert.Equal({"00000", "0000.00", "+00262144", "-03932160", "+020.00", "100100.0000", "+00104.25", "+4.41",
                               "+0265", "+0015", "+0015", "-1.00", "+0.00", "+0.00", "+1.00"}, row.Take(15))
             End Sub)
@@ -110,7 +108,7 @@ Public Class RecorderTests
     <Fact>
     Public Sub DownloadMemoryRevision100()
         Run(Sub(form)
-                Dim row = DownloadedRow(form, "1.00", Page("TST1"), Bytes(CByte(0), CByte(0), CByte(&HC), CByte(128), 126976), Bytes())
+                Dim row = DownloadedRow(form, "1.00", Page, Bytes(CByte(0), CByte(0), CByte(&HC), CByte(128), 126976), Bytes())
                 Assert.Equal({"00000", "0000.00", "+00786432", "+00126976", "+020.00", "060200.0000", "+04253.56", "+4.40"}, row.Take(8))
             End Sub)
     End Sub
@@ -119,7 +117,7 @@ Public Class RecorderTests
     Public Sub DownloadMemoryRevision200()
         Run(Sub(form)
                 Dim erased = String.Concat(Enumerable.Repeat("FF", 64))
-                Dim row = DownloadedRow(form, "2.00", Page("TST1"), Bytes(CByte(0), CByte(0), CByte(4), CByte(160), CByte(0), CByte(0), CByte(&HC4)), erased)
+                Dim row = DownloadedRow(form, "2.00", Page, Bytes(CByte(0), CByte(0), CByte(4), CByte(160), CByte(0), CByte(0), CByte(&HC4)), erased)
                 Assert.Equal({"00000", "0000.00", "+00262144", "-03932160", "+020.00", "100100.0000", "+00104.25", "+4.07", "+0000"}, row.Take(9))
             End Sub)
     End Sub
@@ -149,7 +147,7 @@ Public Class RecorderTests
     <Fact>
     Public Sub DownloadMemoryOfAnUnknownRevisionStops()
         Run(Sub(form)
-                Plug(form, Device("9.99", Page("TST1")))
+                Plug(form, Device("9.99", Page))
                 form.Button_Download.PerformClick()
                 Assert.Equal("DEVICE REVISION NOT RECOGNIZED", Answered.Last())
                 Assert.Equal("DL MEM ERROR", form.Label_Status1.Text)
@@ -208,7 +206,7 @@ Public Class RecorderTests
     Public Sub ClosingReleasesTheRecorderAndStopsTheThreads()
         Dim closed As GARVEVEL_APP = Nothing
         Run(Sub(form)
-                Plug(form, Device("1.50", Page("TST1")))
+                Plug(form, Device("1.50", Page))
                 closed = form
             End Sub)
         Assert.True(closed.IsDisposed)
