@@ -71,6 +71,7 @@ Partial Public Class GARVEVEL_APP
             End Try
         End If
         ' Charts are cleared before the range checks, so a rejected range leaves them empty.
+        maincounter = 0
         Chart_ALT.Series("ALT").Points.Clear()
         Chart_TMP.Series("TMP").Points.Clear()
         Chart_PRE.Series("PRE").Points.Clear()

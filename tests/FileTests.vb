@@ -98,6 +98,9 @@ Public Class FileTests
                     Assert.Equal({"", ""}, {form.TextBox_Xmin.Text, form.TextBox_Xmax.Text})
                     Assert.Empty(form.Chart_ALT.Series("ALT").Points)
                 Next
+                form.TabControl1.SelectedIndex = 1
+                form.CheckBoxAlt.Checked = True
+                WaitFor(Function() Not form.Timer1.Enabled AndAlso Not form.Timer2.Enabled)
             End Sub)
     End Sub
 
