@@ -311,6 +311,14 @@ Partial Public Class GARVEVEL_APP
     End Sub
 
     '*******************************************************************************************
+    Private Sub ToolTip1_Draw(sender As Object, e As DrawToolTipEventArgs) Handles ToolTip1.Draw
+        ' ToolTip1.OwnerDraw is set when the form is shown, so each tip is drawn here.
+        e.DrawBackground()
+        e.DrawBorder()
+        e.DrawText()
+    End Sub
+
+    '*******************************************************************************************
 
     <System.Diagnostics.DebuggerNonUserCode()>
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)

@@ -1,6 +1,6 @@
 ''' <summary>
-''' Jobs 1 to 6 and 12 to 14 of shared/jobs.md: the window, the recorder through the HID stand-in,
-''' the downloads, the screenshot, reset and close.
+''' Jobs 1 to 6 and 12 to 15 of shared/jobs.md: the window, the recorder through the HID stand-in,
+''' the downloads, the screenshot, reset, close and hover help.
 ''' </summary>
 Public Class RecorderTests
 
@@ -166,6 +166,25 @@ Public Class RecorderTests
                     Assert.Equal(form.Size, picture.Size)
                 End Using
                 AssertOpened("SCREENSHOT")
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Hover help: ToolTip1 is owner-drawn once the form is shown, so a tip holds only what the form
+    ''' draws. The tip is shown over the empty white chart, where only its text is dark.
+    ''' </summary>
+    <Fact>
+    Public Sub HoverHelpDrawsTheTipText()
+        Run(Sub(form)
+                form.Location = Point.Empty
+                form.ToolTip1.Show(form.ToolTip1.GetToolTip(form.Button_PLOT), form.Chart_ALT, New Point(100, 100))
+                Dim inside = form.Chart_ALT.PointToScreen(New Point(104, 104))
+                Using picture As New Bitmap(200, 40), screen = Graphics.FromImage(picture)
+                    WaitFor(Function()
+                                screen.CopyFromScreen(inside, Point.Empty, picture.Size)
+                                Return Enumerable.Range(0, 200 * 40).Count(Function(n) picture.GetPixel(n Mod 200, n \ 200).GetBrightness() < 0.3) > 30
+                            End Function, 5)
+                End Using
             End Sub)
     End Sub
 
