@@ -277,6 +277,7 @@ Partial Public Class GARVEVEL_APP
         ' The screen area at the window's position is copied, so anything lying over the window is
         ' captured too.
         g.CopyFromScreen(Me.Location.X, Me.Location.Y, 0, 0, Me.Size, CopyPixelOperation.SourceCopy)
+        g.Dispose()
 
         If (Not System.IO.Directory.Exists(Directory.GetCurrentDirectory + "\SCREENSHOT\")) Then
             System.IO.Directory.CreateDirectory(Directory.GetCurrentDirectory + "\SCREENSHOT\")
@@ -284,6 +285,7 @@ Partial Public Class GARVEVEL_APP
 
         ' Two screenshots in the same second get the same name.
         bmp.Save(Path.Combine(Directory.GetCurrentDirectory, "SCREENSHOT", "MAV-" & DateTime.Now.Year & "_" & DateTime.Now.Month & "_" & DateTime.Now.Day & "___" & DateTime.Now.Hour & "_" & DateTime.Now.Minute & "_" & DateTime.Now.Second & ".png"), ImageFormat.Png)
+        bmp.Dispose()
         Process.Start("explorer.exe", Directory.GetCurrentDirectory + "\SCREENSHOT")
         Label_Status1.Text = "SCREENSHOT DONE"
     End Sub

@@ -491,39 +491,40 @@ Partial Public Class GARVEVEL_APP
             'if OK button is pressed
             If FileBrowser.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 'open selected file for reading
-                Dim sr As New StreamReader((FileBrowser.FileName))
-                'check how many lines the file contains
-                totalLinesCount = System.IO.File.ReadAllLines(FileBrowser.FileName).Length
-                'if file is empty
-                If totalLinesCount = 0 Then
-                    MsgBox("FILE IS EMPTY", MsgBoxStyle.OkOnly, "ERROR")
-                    'Unlock buttons
-                    Button_PLOT.Enabled = True
-                    Button_Download.Enabled = True
-                    Button_open.Enabled = True
-                    Button_ResetAll.Enabled = True
-                    Button_SETTINGS.Enabled = True
-                    Button_signature.Enabled = True
-                    ' The buttons are unlocked just above because this exit skips the unlock at
-                    ' the end of the handler.
-                    Exit Sub
-                End If
-                'clear chart on start
-                Chart_SIG.Series("SIG2").Points.Clear()
-                k = 0 'ADD K at initial value 0
-                For i = 0 To totalLinesCount - 1
-                    ds = sr.ReadLine().Trim()
-                    If Microsoft.VisualBasic.Left(ds, 1) = "%" Then
-                        'remove extra characters
-                        ds = ds.Trim.Replace(vbNullChar, "").Replace("*", "").Replace(" ", "").Replace("%", "")
-                        ' After stripping, "%-04194304 **" becomes "-04194304" and is plotted as
-                        ' 4194304. X is the line's position among "%" lines. A line that does not
-                        ' parse throws, and points added so far stay on the chart.
-                        Chart_SIG.Series("SIG2").Points.AddXY(k, Math.Abs(Integer.Parse(ds)))
-                        'ADD 1 to k
-                        k = k + 1
+                Using sr As New StreamReader((FileBrowser.FileName))
+                    'check how many lines the file contains
+                    totalLinesCount = System.IO.File.ReadAllLines(FileBrowser.FileName).Length
+                    'if file is empty
+                    If totalLinesCount = 0 Then
+                        MsgBox("FILE IS EMPTY", MsgBoxStyle.OkOnly, "ERROR")
+                        'Unlock buttons
+                        Button_PLOT.Enabled = True
+                        Button_Download.Enabled = True
+                        Button_open.Enabled = True
+                        Button_ResetAll.Enabled = True
+                        Button_SETTINGS.Enabled = True
+                        Button_signature.Enabled = True
+                        ' The buttons are unlocked just above because this exit skips the unlock at
+                        ' the end of the handler.
+                        Exit Sub
                     End If
-                Next
+                    'clear chart on start
+                    Chart_SIG.Series("SIG2").Points.Clear()
+                    k = 0 'ADD K at initial value 0
+                    For i = 0 To totalLinesCount - 1
+                        ds = sr.ReadLine().Trim()
+                        If Microsoft.VisualBasic.Left(ds, 1) = "%" Then
+                            'remove extra characters
+                            ds = ds.Trim.Replace(vbNullChar, "").Replace("*", "").Replace(" ", "").Replace("%", "")
+                            ' After stripping, "%-04194304 **" becomes "-04194304" and is plotted as
+                            ' 4194304. X is the line's position among "%" lines. A line that does not
+                            ' parse throws, and points added so far stay on the chart.
+                            Chart_SIG.Series("SIG2").Points.AddXY(k, Math.Abs(Integer.Parse(ds)))
+                            'ADD 1 to k
+                            k = k + 1
+                        End If
+                    Next
+                End Using
 
             End If
             TabControl1.SelectedIndex = 6
@@ -625,73 +626,74 @@ Partial Public Class GARVEVEL_APP
 
 
                 'open selected file for reading
-                Dim sr As New StreamReader((FileBrowser.FileName))
-                'check how many lines the file contains
-                linecount = System.IO.File.ReadAllLines(FileBrowser.FileName).Length
-                'if file is empty
-                If linecount = 0 Then
-                    MsgBox("FILE IS EMPTY", MsgBoxStyle.OkOnly, "ERROR")
-                    'Unlock buttons
-                    Button_PLOT.Enabled = True
-                    Button_Download.Enabled = True
-                    Button_open.Enabled = True
-                    Button_ResetAll.Enabled = True
-                    Button_SETTINGS.Enabled = True
-                    Button_signature.Enabled = True
-                    Exit Sub
-                End If
-                ' fileopened becomes True only once a data row parses, so a record with only
-                ' header and signature lines leaves it False.
-                fileopened = False
-                'clear chart on start
-                Chart_SIG.Series("SIG1").Points.Clear()
-                k = 0 'ADD K at initial value 0
-                j = 0
-                'read all lines 1 by 1 and add 1 to counter j
-                For i = 0 To linecount - 1
-                    ds1 = sr.ReadLine().Trim()
-                    ' ds keeps the unstripped line for the data-row test below, while ds1 is cut
-                    ' down for the signature plot.
-                    ds = ds1
-                    If Microsoft.VisualBasic.Left(ds1, 1) = "%" Then
-                        'remove extra characters
-                        ds1 = ds1.Trim.Replace(vbNullChar, "").Replace("*", "").Replace(" ", "").Replace("%", "")
-                        Chart_SIG.Series("SIG1").Points.AddXY(k, Math.Abs(Integer.Parse(ds1)))
-                        'ADD 1 to k
-                        k = k + 1
+                Using sr As New StreamReader((FileBrowser.FileName))
+                    'check how many lines the file contains
+                    linecount = System.IO.File.ReadAllLines(FileBrowser.FileName).Length
+                    'if file is empty
+                    If linecount = 0 Then
+                        MsgBox("FILE IS EMPTY", MsgBoxStyle.OkOnly, "ERROR")
+                        'Unlock buttons
+                        Button_PLOT.Enabled = True
+                        Button_Download.Enabled = True
+                        Button_open.Enabled = True
+                        Button_ResetAll.Enabled = True
+                        Button_SETTINGS.Enabled = True
+                        Button_signature.Enabled = True
+                        Exit Sub
                     End If
-
-                    'Full List of parameters:
-                    '<Count>;<Time>;<TemperatureRaw>;<PressureRaw>;<Temperature>;<Pressure>;<Altitude>;<Battery>;<iACCX>;<iACCY>;<iACCZ>;<ACCX>;<ACCY>;<ACCZ>;<ACC3D>
-
-                    'Remove characters <%,'>
-                    If Microsoft.VisualBasic.Left(ds, 1) <> "%" And Microsoft.VisualBasic.Left(ds, 1) <> "'" Then
-                        'remove extra characters
-                        ds = ds.Trim.Replace(vbNullChar, "").Replace("*", "").Replace(" ", "").Replace("%", "")
-                        ' Any line not starting with "%" or "'" is taken as a data row. A blank
-                        ' line also lands here, and its empty first field makes Integer.Parse
-                        ' throw. Double.Parse follows the current culture, so the decimal
-                        ' separator in the file must match it.
-                        CH = ds.Split(StringSeparators, StringSplitOptions.None)
-                        DataBuffer(j, 0) = Integer.Parse(CH(0))
-                        DataBuffer(j, 1) = Double.Parse(CH(1))
-                        ' DataBuffer keeps Temperature, Pressure, Altitude and Battery in columns
-                        ' 2 to 5. It skips the raw values in fields 2 and 3, and column 6 is not
-                        ' filled.
-                        DataBuffer(j, 2) = Double.Parse(CH(4))
-                        DataBuffer(j, 3) = Double.Parse(CH(5))
-                        DataBuffer(j, 4) = Double.Parse(CH(6))
-                        DataBuffer(j, 5) = Double.Parse(CH(7))
-                        'Calculates real Acceleration for revision 1.50, 2.50, 3.50, 4.50
-                        If revision = 300 Then
-                            ' Only code 300 loads ACC3D. A row with fewer than 15 fields throws
-                            ' here.
-                            DataBuffer(j, 7) = Double.Parse(CH(14))
+                    ' fileopened becomes True only once a data row parses, so a record with only
+                    ' header and signature lines leaves it False.
+                    fileopened = False
+                    'clear chart on start
+                    Chart_SIG.Series("SIG1").Points.Clear()
+                    k = 0 'ADD K at initial value 0
+                    j = 0
+                    'read all lines 1 by 1 and add 1 to counter j
+                    For i = 0 To linecount - 1
+                        ds1 = sr.ReadLine().Trim()
+                        ' ds keeps the unstripped line for the data-row test below, while ds1 is cut
+                        ' down for the signature plot.
+                        ds = ds1
+                        If Microsoft.VisualBasic.Left(ds1, 1) = "%" Then
+                            'remove extra characters
+                            ds1 = ds1.Trim.Replace(vbNullChar, "").Replace("*", "").Replace(" ", "").Replace("%", "")
+                            Chart_SIG.Series("SIG1").Points.AddXY(k, Math.Abs(Integer.Parse(ds1)))
+                            'ADD 1 to k
+                            k = k + 1
                         End If
-                        j = j + 1
-                        fileopened = True
-                    End If
-                Next
+
+                        'Full List of parameters:
+                        '<Count>;<Time>;<TemperatureRaw>;<PressureRaw>;<Temperature>;<Pressure>;<Altitude>;<Battery>;<iACCX>;<iACCY>;<iACCZ>;<ACCX>;<ACCY>;<ACCZ>;<ACC3D>
+
+                        'Remove characters <%,'>
+                        If Microsoft.VisualBasic.Left(ds, 1) <> "%" And Microsoft.VisualBasic.Left(ds, 1) <> "'" Then
+                            'remove extra characters
+                            ds = ds.Trim.Replace(vbNullChar, "").Replace("*", "").Replace(" ", "").Replace("%", "")
+                            ' Any line not starting with "%" or "'" is taken as a data row. A blank
+                            ' line also lands here, and its empty first field makes Integer.Parse
+                            ' throw. Double.Parse follows the current culture, so the decimal
+                            ' separator in the file must match it.
+                            CH = ds.Split(StringSeparators, StringSplitOptions.None)
+                            DataBuffer(j, 0) = Integer.Parse(CH(0))
+                            DataBuffer(j, 1) = Double.Parse(CH(1))
+                            ' DataBuffer keeps Temperature, Pressure, Altitude and Battery in columns
+                            ' 2 to 5. It skips the raw values in fields 2 and 3, and column 6 is not
+                            ' filled.
+                            DataBuffer(j, 2) = Double.Parse(CH(4))
+                            DataBuffer(j, 3) = Double.Parse(CH(5))
+                            DataBuffer(j, 4) = Double.Parse(CH(6))
+                            DataBuffer(j, 5) = Double.Parse(CH(7))
+                            'Calculates real Acceleration for revision 1.50, 2.50, 3.50, 4.50
+                            If revision = 300 Then
+                                ' Only code 300 loads ACC3D. A row with fewer than 15 fields throws
+                                ' here.
+                                DataBuffer(j, 7) = Double.Parse(CH(14))
+                            End If
+                            j = j + 1
+                            fileopened = True
+                        End If
+                    Next
+                End Using
                 ' This is reached only when every line parsed. Any exception jumps to the Catch,
                 ' so nothing is plotted, though SIG1 points already added stay.
                 PlotGraph()

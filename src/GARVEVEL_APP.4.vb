@@ -28,6 +28,7 @@ Partial Public Class GARVEVEL_APP
                 tooltip1.ToolTipTitle = "ONLY USE INTEGERS FROM 0 TO 20"
                 tooltip1.Show("NOT AN INTEGER VALUE", TextBox_FilterFactor, New Point(0, -80), 2500)
                 TextBox_FilterFactor.Text = ""
+                Exit Sub
             End Try
             If i >= 1 AndAlso i <= 20 Then
                 FilterFactor = i
@@ -272,9 +273,9 @@ Partial Public Class GARVEVEL_APP
                     y += TempDataBuffer(k, 2)
                     z += TempDataBuffer(k, 3)
                 Next
-                x = x / (nonzerodatapoints - k + 1)
-                y = y / (nonzerodatapoints - k + 1)
-                z = z / (nonzerodatapoints - k + 1)
+                x = x / (nonzerodatapoints - i)
+                y = y / (nonzerodatapoints - i)
+                z = z / (nonzerodatapoints - i)
             End If
             ' This is a forward moving average over rows i..i+window-1. Near the end the window
             ' shrinks to the rows left: with window 3 and 10 rows, row 8 gets the mean of rows 8
@@ -348,7 +349,7 @@ Partial Public Class GARVEVEL_APP
                 For k = i To nonzerodatapoints - 1
                     x += TempDataBuffer(k, 9)
                 Next
-                x = x / (nonzerodatapoints - k + 1)
+                x = x / (nonzerodatapoints - i)
             End If
             If nonzerodatapoints > window And i + window <= nonzerodatapoints - 1 Then
                 x = 0
@@ -399,7 +400,7 @@ Partial Public Class GARVEVEL_APP
                 For k = i To nonzerodatapoints - 1
                     x += TempDataBuffer(k, 11)
                 Next
-                x = x / (nonzerodatapoints - k + 1)
+                x = x / (nonzerodatapoints - i)
             End If
             If nonzerodatapoints > window And i + window <= nonzerodatapoints - 1 Then
                 x = 0
@@ -430,7 +431,7 @@ Partial Public Class GARVEVEL_APP
                 For k = i To nonzerodatapoints - 1
                     x += TempDataBuffer(k, 13)
                 Next
-                x = x / (nonzerodatapoints - k + 1)
+                x = x / (nonzerodatapoints - i)
             End If
             If nonzerodatapoints > window And i + window <= nonzerodatapoints - 1 Then
                 x = 0
@@ -463,11 +464,12 @@ Partial Public Class GARVEVEL_APP
                 altmax(0) = TempDataBuffer(i, 8)
                 altmax(1) = i
                 ' Ascent time runs from the first row to the peak and descent from the peak to the
-                ' last row. Each average speed is peak / time, e.g. 300 m in 6.000 s gives 50 m/s.
+                ' last row. Each average speed is peak / time, e.g. 300 m in 6.000 s gives 50 m/s. A
+                ' peak on the last row has no descent time and leaves the descent speed at 0.
                 tasc(0) = Math.Round(TempDataBuffer(i, 1) - TempDataBuffer(0, 1), 3)
                 vasc(0) = altmax(0) / tasc(0)
                 tdesc(0) = Math.Abs(Math.Round(TempDataBuffer(nonzerodatapoints - 1, 1) - TempDataBuffer(i, 1), 3))
-                vdesc(0) = altmax(0) / tdesc(0)
+                If tdesc(0) > 0 Then vdesc(0) = altmax(0) / tdesc(0) Else vdesc(0) = 0
             End If
             counter += 1
             If counter Mod percent = 0 Then IncrementPB()
