@@ -69,10 +69,10 @@ Partial Public Class GARVEVEL_APP
         Dummy()
     End Sub
     Private Sub GARVEVEL_APP_Shown(sender As Object, e As EventArgs) Handles Me.Shown
-        oijdjg.StartPosition = FormStartPosition.CenterParent
-        oijdjg.ShowDialog()
+        StartupDialog.StartPosition = FormStartPosition.CenterParent
+        StartupDialog.ShowDialog()
 
-        oijdjg.BringToFront()
+        StartupDialog.BringToFront()
         Cursor.Current = Cursors.Default
         fileopened = False
 

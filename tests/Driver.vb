@@ -9,7 +9,7 @@ Imports System.Runtime.ExceptionServices
 ''' </summary>
 Module Driver
 
-    ''' <summary>What the modal dialogs said, in order: "oijdjg", a message box's text, a file dialog's title.</summary>
+    ''' <summary>What the modal dialogs said, in order: "StartupDialog", a message box's text, a file dialog's title.</summary>
     Public ReadOnly Answered As New List(Of String)
     ''' <summary>The file the next file dialog opens, and the button message boxes get.</summary>
     Public FileToOpen As String
@@ -65,8 +65,8 @@ Module Driver
     Private Sub Answerer_Tick(sender As Object, e As EventArgs) Handles Answerer.Tick
         For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso f.Modal).ToList()
             Dim buttons = box.Controls.OfType(Of Button)()
-            If TypeOf box Is oijdjg Then
-                Answered.Add("oijdjg")
+            If TypeOf box Is StartupDialog Then
+                Answered.Add("StartupDialog")
                 box.AcceptButton.PerformClick()
             ElseIf box.Controls.OfType(Of ComboBox)().Any() Then
                 Answered.Add(box.Text)

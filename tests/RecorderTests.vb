@@ -18,7 +18,7 @@ Public Class RecorderTests
         Run(Sub(form)
                 Assert.Equal("MAV User v1.02", form.Text)
                 Assert.True(form.Visible)
-                Assert.Equal({"oijdjg"}, Answered)
+                Assert.Equal({"StartupDialog"}, Answered)
                 Dim charts = {form.Chart_ALT, form.Chart_PRE, form.Chart_TMP, form.Chart_VEL, form.Chart_ACC, form.Chart_BAT, form.Chart_SIG}
                 Assert.Equal({"ALT", "PRE", "TMP", "VEL", "ACC", "BAT", "SIG1 SIG2"}, charts.Select(Function(c) String.Join(" ", c.Series.Select(Function(s) s.Name))))
             End Sub)

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' The start-up dialog that GARVEVEL_APP_Shown shows: one OK button closes it.
 ''' </summary>
-Public Class oijdjg
+Public Class StartupDialog
     Inherits Form
 
     Public Sub New()
