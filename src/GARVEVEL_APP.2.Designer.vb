@@ -2,7 +2,7 @@ Partial Class GARVEVEL_APP
     Inherits System.Windows.Forms.Form
 
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
-    Friend WithEvents Button_BREO_M As System.Windows.Forms.Button
+    Friend WithEvents Button_USB As System.Windows.Forms.Button
     Friend WithEvents Button_SETTINGS As System.Windows.Forms.Button
     Friend WithEvents Button_Download As System.Windows.Forms.Button
     Friend WithEvents Label_Status1 As System.Windows.Forms.Label

@@ -170,8 +170,8 @@ Partial Public Class GARVEVEL_APP
         ' Only a device matching both vendor and product ID is handled; other HID devices are
         ' ignored.
         If hidGetVendorID(pHandle1) = VendorID1 And hidGetProductID(pHandle1) = ProductID1 Then
-            Button_BREO_M.BackColor = Color.Green
-            Button_BREO_M.Text = "USB CONNECTED"
+            Button_USB.BackColor = Color.Green
+            Button_USB.Text = "USB CONNECTED"
 
             Button_Download.Enabled = True
             Button_SETTINGS.Enabled = True
@@ -205,8 +205,8 @@ Partial Public Class GARVEVEL_APP
 
             hidSetReadNotify(hidGetHandle(VendorID1, ProductID1), False)
 
-            Button_BREO_M.BackColor = Color.Brown
-            Button_BREO_M.Text = "USB NOT CONNECTED"
+            Button_USB.BackColor = Color.Brown
+            Button_USB.Text = "USB NOT CONNECTED"
 
             Label_Fw.Text = "00.00"
             Label_boot.Text = "00.00"

@@ -25,7 +25,7 @@ Partial Class GARVEVEL_APP
         Dim Series8 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
         Dim Series14 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
-        Me.Button_BREO_M = New System.Windows.Forms.Button()
+        Me.Button_USB = New System.Windows.Forms.Button()
         Me.Button_SETTINGS = New System.Windows.Forms.Button()
         Me.Button_Download = New System.Windows.Forms.Button()
         Me.Label_Status1 = New System.Windows.Forms.Label()
@@ -127,20 +127,20 @@ Partial Class GARVEVEL_APP
         '
         Me.Timer1.Interval = 500
         '
-        'Button_BREO_M
+        'Button_USB
         '
-        Me.Button_BREO_M.BackColor = System.Drawing.Color.Brown
-        Me.Button_BREO_M.Enabled = False
-        Me.Button_BREO_M.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.Button_BREO_M.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.Button_BREO_M.ForeColor = System.Drawing.Color.WhiteSmoke
-        Me.Button_BREO_M.Location = New System.Drawing.Point(5, 6)
-        Me.Button_BREO_M.Name = "Button_BREO_M"
-        Me.Button_BREO_M.Size = New System.Drawing.Size(84, 48)
-        Me.Button_BREO_M.TabIndex = 99
-        Me.Button_BREO_M.TabStop = False
-        Me.Button_BREO_M.Text = "USB IS NOT CONNECTED"
-        Me.Button_BREO_M.UseVisualStyleBackColor = False
+        Me.Button_USB.BackColor = System.Drawing.Color.Brown
+        Me.Button_USB.Enabled = False
+        Me.Button_USB.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Button_USB.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
+        Me.Button_USB.ForeColor = System.Drawing.Color.WhiteSmoke
+        Me.Button_USB.Location = New System.Drawing.Point(5, 6)
+        Me.Button_USB.Name = "Button_USB"
+        Me.Button_USB.Size = New System.Drawing.Size(84, 48)
+        Me.Button_USB.TabIndex = 99
+        Me.Button_USB.TabStop = False
+        Me.Button_USB.Text = "USB IS NOT CONNECTED"
+        Me.Button_USB.UseVisualStyleBackColor = False
         '
         'Button_SETTINGS
         '
@@ -1128,7 +1128,7 @@ Partial Class GARVEVEL_APP
         Me.Controls.Add(Me.Label_Status1)
         Me.Controls.Add(Me.Button_Download)
         Me.Controls.Add(Me.Button_SETTINGS)
-        Me.Controls.Add(Me.Button_BREO_M)
+        Me.Controls.Add(Me.Button_USB)
         Me.Controls.Add(Me.ShapeContainer1)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximumSize = New System.Drawing.Size(1023, 651)
