@@ -475,52 +475,37 @@ Partial Public Class GARVEVEL_APP
         ' Every row up to upcounter is written, whether or not the download filled it.
         For j = 0 To upcounter
 
-            TempByte = DataIn(j, 0)
-            sb.Append((TempByte).ToString("00000") + ";")
+            sb.Append(DataIn(j, 0).ToString("00000") + ";")
 
-            TempByte = DataIn(j, 1)
-            sb.Append((TempByte).ToString("0000.00") + ";")
+            sb.Append(DataIn(j, 1).ToString("0000.00") + ";")
 
-            TempByte = DataIn(j, 2)
             ' The two format sections pad positive and negative values alike, for example -1234
             ' gives "-00001234".
-            sb.Append((TempByte).ToString("+00000000;-00000000") + ";")
+            sb.Append(DataIn(j, 2).ToString("+00000000;-00000000") + ";")
 
-            TempByte = DataIn(j, 3)
-            sb.Append((TempByte).ToString("+00000000;-00000000") + ";")
+            sb.Append(DataIn(j, 3).ToString("+00000000;-00000000") + ";")
 
-            TempByte = DataIn(j, 4)
-            sb.Append((TempByte).ToString("+000.00;-000.00") + ";")
+            sb.Append(DataIn(j, 4).ToString("+000.00;-000.00") + ";")
 
-            TempByte = DataIn(j, 5)
-            sb.Append((TempByte).ToString("000000.0000") + ";")
+            sb.Append(DataIn(j, 5).ToString("000000.0000") + ";")
 
-            TempByte = DataIn(j, 6)
-            sb.Append((TempByte).ToString("+00000.00;-00000.00") + ";")
+            sb.Append(DataIn(j, 6).ToString("+00000.00;-00000.00") + ";")
 
-            TempByte = DataIn(j, 7)
-            sb.Append((TempByte).ToString("+0.00;-0.00") + ";")
+            sb.Append(DataIn(j, 7).ToString("+0.00;-0.00") + ";")
 
-            TempByte = DataIn(j, 8)
-            sb.Append((TempByte).ToString("+0000;-0000") + ";")
+            sb.Append(DataIn(j, 8).ToString("+0000;-0000") + ";")
 
-            TempByte = DataIn(j, 9)
-            sb.Append((TempByte).ToString("+0000;-0000") + ";")
+            sb.Append(DataIn(j, 9).ToString("+0000;-0000") + ";")
 
-            TempByte = DataIn(j, 10)
-            sb.Append((TempByte).ToString("+0000;-0000") + ";")
+            sb.Append(DataIn(j, 10).ToString("+0000;-0000") + ";")
 
-            TempByte = DataIn(j, 11)
-            sb.Append((TempByte).ToString("+0.00;-0.00") + ";")
+            sb.Append(DataIn(j, 11).ToString("+0.00;-0.00") + ";")
 
-            TempByte = DataIn(j, 12)
-            sb.Append((TempByte).ToString("+0.00;-0.00") + ";")
+            sb.Append(DataIn(j, 12).ToString("+0.00;-0.00") + ";")
 
-            TempByte = DataIn(j, 13)
-            sb.Append((TempByte).ToString("+0.00;-0.00") + ";")
+            sb.Append(DataIn(j, 13).ToString("+0.00;-0.00") + ";")
 
-            TempByte = DataIn(j, 14)
-            sb.Append((TempByte).ToString("+0.00;-0.00") + "; **")
+            sb.Append(DataIn(j, 14).ToString("+0.00;-0.00") + "; **")
 
             sb.AppendLine()
         Next

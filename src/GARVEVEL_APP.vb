@@ -87,7 +87,6 @@ Partial Public Class GARVEVEL_APP
 
     Dim TempDate As Date
     Dim TempString As String
-    Dim TempByte As Double
 
     ''' <summary>
     ''' Each of these arrays holds three entries, indices 0 to 2.
