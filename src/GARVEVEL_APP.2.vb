@@ -699,7 +699,7 @@ Partial Public Class GARVEVEL_APP
                 Else
                     TempBuffer(k + 3) = 0
                 End If
-                TemperatureRaw = BitConverter.ToInt32(TempBuffer, k + 0)
+                TemperatureRaw = BitConverter.ToInt32(TempBuffer, k)
 
                 'an erased record reads as all ones
                 If TemperatureRaw <> -1 Then

@@ -491,7 +491,7 @@ Partial Public Class GARVEVEL_APP
             'if OK button is pressed
             If FileBrowser.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 'open selected file for reading
-                Using sr As New StreamReader((FileBrowser.FileName))
+                Using sr As New StreamReader(FileBrowser.FileName)
                     'check how many lines the file contains
                     totalLinesCount = System.IO.File.ReadAllLines(FileBrowser.FileName).Length
                     'if file is empty
@@ -575,7 +575,7 @@ Partial Public Class GARVEVEL_APP
                 Dim allLines As New List(Of String)
 
 
-                Dim reader1 As New StreamReader((FileBrowser.FileName))
+                Dim reader1 As New StreamReader(FileBrowser.FileName)
 
 
                 While Not reader1.EndOfStream
@@ -626,7 +626,7 @@ Partial Public Class GARVEVEL_APP
 
 
                 'open selected file for reading
-                Using sr As New StreamReader((FileBrowser.FileName))
+                Using sr As New StreamReader(FileBrowser.FileName)
                     'check how many lines the file contains
                     linecount = System.IO.File.ReadAllLines(FileBrowser.FileName).Length
                     'if file is empty

@@ -108,8 +108,8 @@ Partial Public Class GARVEVEL_APP
     ''' VB array bounds are inclusive, so BufferIn and BufferOut each hold 65 bytes, indices 0 to
     ''' 64, one more than BufferInSize and BufferOutSize.
     ''' </summary>
-    Dim BufferIn(64) As Byte
-    Dim BufferOut(64) As Byte
+    Dim BufferIn(BufferInSize) As Byte
+    Dim BufferOut(BufferOutSize) As Byte
 
     ''' <summary>
     ''' Windows Forms controls may only be used from the thread that created them, so any of these
