@@ -7,7 +7,7 @@ Public Class ER
     ''' not milliseconds; 0 still does one pass.
     ''' </summary>
     Public Shared Sub Sleep(ByVal time As Integer)
-        For Read_Port_Count As Integer = 0 To time Step 1
+        For Pass As Integer = 0 To time Step 1
             My.Application.DoEvents()
             System.Threading.Thread.Sleep(0)
         Next

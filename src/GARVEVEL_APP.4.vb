@@ -79,8 +79,8 @@ Partial Public Class GARVEVEL_APP
         Chart_VEL.Series("VEL").Points.Clear()
         Chart_ACC.Series("ACC").Points.Clear()
         Chart_BAT.Series("BAT").Points.Clear()
-        ' These are the default upper indexes per revision and must match the limits checked at
-        ' 203 to 263. An unknown revision keeps Xmax from the previous plot.
+        ' These are the default upper indexes per revision and must match the limits checked
+        ' below. An unknown revision keeps Xmax from the previous plot.
         If revision = 100 Then
             Xmax = 14251
         ElseIf revision = 200 Then
@@ -325,7 +325,7 @@ Partial Public Class GARVEVEL_APP
             If revision = 300 Then
                 ' Differences are divided by a fixed sample step per revision, not by the time
                 ' column. A 0.5 m rise between two rows at 0.02 gives 25 m/s. A different sample
-                ' rate needs this divisor and the ones at 388 and 390 changed together.
+                ' rate needs this divisor and the two in the acceleration pass changed together.
                 TempDataBuffer(i, 9) = ((TempDataBuffer(i, 8) - TempDataBuffer(i - 1, 8)) / 0.02)
             ElseIf revision = 200 Then
                 TempDataBuffer(i, 9) = ((TempDataBuffer(i, 8) - TempDataBuffer(i - 1, 8)) / 0.02)
@@ -366,7 +366,7 @@ Partial Public Class GARVEVEL_APP
                 x = x / (nonzerodatapoints - i)
             End If
             ' Abs makes descent plot as a positive speed. The acceleration derived from column 10
-            ' at 388/390 therefore follows speed, not signed velocity.
+            ' below therefore follows speed, not signed velocity.
             TempDataBuffer(i, 10) = Math.Abs(x)
             counter += 1
             If counter Mod percent = 0 Then IncrementPB()
