@@ -398,11 +398,7 @@ Partial Public Class GARVEVEL_APP
         ' to 25 are 255.
         If (TempBuffer(22) = 255 Or TempBuffer(23) = 255 Or TempBuffer(24) = 255 Or TempBuffer(25) = 255) And TempBuffer(26) = 255 Then
             empty = 1
-            Dim result = MsgBox("NO RECORD DETECTED. EMPTY DATA FILE WILL BE CREATED.", MsgBoxStyle.Exclamation, "ATTENTION")
-
-            If result = MsgBoxResult.Ok Then
-
-            End If
+            MsgBox("NO RECORD DETECTED. EMPTY DATA FILE WILL BE CREATED.", MsgBoxStyle.Exclamation, "ATTENTION")
         End If
 
         WriteHeader()
